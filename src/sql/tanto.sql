@@ -1,0 +1,27 @@
+-- The staff master TANTO and the message table MSG. The types are taken by Oracle and PostgreSQL.
+CREATE TABLE TANTO (
+    KAISYA   NUMERIC(4)    NOT NULL,
+    CD       NUMERIC(13)   NOT NULL,
+    NM       VARCHAR(40),
+    KANA     VARCHAR(40),
+    TENPO    NUMERIC(5),
+    ANSYO    NUMERIC(5),
+    OPNFLG   NUMERIC(1),
+    URIFLG   NUMERIC(1),
+    HENFLG   NUMERIC(1),
+    VIDFLG   NUMERIC(1),
+    TENFLG   NUMERIC(1),
+    CLSFLG   NUMERIC(1),
+    JNLFLG   NUMERIC(1),
+    MONFLG   NUMERIC(1),
+    XPRFLG   NUMERIC(1),
+    NIPFLG   NUMERIC(1),
+    PRMFLG   NUMERIC(1),
+    KAKFLG   NUMERIC(1),
+    SYOFLG   NUMERIC(1),
+    KANFLG   NUMERIC(1),
+    LEVELNO  NUMERIC(2),
+    TAISYOKU NUMERIC(8),
+    SALARY   NUMERIC(9),
+    PRIMARY KEY (KAISYA, CD)
+);
