@@ -17,7 +17,9 @@ if ! run "$bin/pg_ctl -D $data status" >/dev/null 2>&1; then
 fi
 psql="psql -h 127.0.0.1 -p $port -v ON_ERROR_STOP=1 -q"
 if ! $psql -U postgres -tAc "SELECT 1 FROM pg_database WHERE datname='tanto'" | grep -q 1; then
-  $psql -U postgres -c "CREATE ROLE tanto LOGIN PASSWORD 'tanto'" -c "CREATE DATABASE tanto OWNER tanto"
+  $psql -U postgres -tAc "SELECT 1 FROM pg_roles WHERE rolname='tanto'" | grep -q 1 ||
+    $psql -U postgres -c "CREATE ROLE tanto LOGIN PASSWORD 'tanto'"
+  $psql -U postgres -c "CREATE DATABASE tanto OWNER tanto"
   $psql -U postgres -d tanto -c "CREATE EXTENSION orafce" -c "ALTER DATABASE tanto SET search_path = public, oracle"
   $psql -U tanto -d tanto -f "$here/src/sql/tanto.sql"
 fi
