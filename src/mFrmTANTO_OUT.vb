@@ -1468,14 +1468,15 @@ Public Class mFrmTANTO_OUT
         Dim strWrite As String
         Dim intCnt As Integer
 
+        ' The titles follow the columns of gDBTable, 2 to 23 in SELECT order. Before any list was
+        ' shown, the captions come from gobjTANTO as in subDataGrid_Set.
+        If mudtItemNM(2) = Nothing Then
+            gobjTANTO.sub_IDNM()
+            mudtItemNM = gobjTANTO.mudtItemNM
+        End If
         strWrite = mudtItemNM(2)
 
-        For intCnt = 3 To 5
-            strWrite = strWrite & "," & mudtItemNM(intCnt)
-        Next
-        strWrite = strWrite & "," & mudtItemNM(21)
-
-        For intCnt = 6 To 20
+        For intCnt = 3 To 23
             strWrite = strWrite & "," & mudtItemNM(intCnt)
         Next
 
