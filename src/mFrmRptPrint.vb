@@ -20,14 +20,21 @@ Public Class mFrmRptPrint
 
     Private WithEvents mdocPrint As New PrintDocument With {.DocumentName = "担当者マスター一覧"}
     Private mintPage As Integer
+    ''' <summary>Left edge of each column, set for each document by psbColumn_X.</summary>
+    Private msngX() As Single
     Private mstrPrinted As String = Format(Now, "yyyy/MM/dd HH:mm")
 
     Protected Overrides Sub OnLoad(e As EventArgs)
         mdocPrint.DefaultPageSettings.Landscape = True
         Select Case gintPrintType
             Case 1
+                ' Mono's preview draws on the paper upright whatever Landscape says, so the preview
+                ' gets A4 on its side as its paper (1/100 inch).
+                mdocPrint.DefaultPageSettings.PaperSize = New PaperSize("A4", 1169, 827)
+                mdocPrint.DefaultPageSettings.Landscape = False
                 Document = mdocPrint
-                WindowState = FormWindowState.Maximized
+                ClientSize = New Size(1000, 720)
+                StartPosition = FormStartPosition.CenterScreen
             Case 2
                 mdocPrint.Print()
                 Close()
@@ -43,44 +50,61 @@ Public Class mFrmRptPrint
     ''' True while more pages follow.
     ''' </summary>
     Private Function fncPage_Layout(intPage As Integer, drawText As Action(Of String, Single, Single, Boolean), drawLine As Action(Of Single, Single, Single)) As Boolean
-        Dim intCols As Integer = gDBTable.Columns.Count
         Dim intPages As Integer = Math.Max(1, Math.Ceiling(gDBTable.Rows.Count / ROWS_PAGE))
-        Dim sngX(intCols) As Single
         Dim sngY As Single = PAGE_MARGIN + 30
 
+        If intPage = 1 Then psbColumn_X()
         drawText("担当者マスター一覧", PAGE_MARGIN, PAGE_MARGIN, True)
         drawText(mstrPrinted & "   " & intPage & " / " & intPages & " 頁", PAGE_W - PAGE_MARGIN - 110, PAGE_MARGIN + 6, False)
 
-        ' Text columns are four times as wide as the others.
-        Dim sngUnit As Single = (PAGE_W - PAGE_MARGIN * 2) / (From col As DataColumn In gDBTable.Columns Select If(col.DataType Is GetType(String), 4, 1)).Sum
-        sngX(0) = PAGE_MARGIN
-        For intCol As Integer = 0 To intCols - 1
-            sngX(intCol + 1) = sngX(intCol) + sngUnit * If(gDBTable.Columns(intCol).DataType Is GetType(String), 4, 1)
-            If intCol + 2 <= UBound(gudtItemNM) Then drawText(gudtItemNM(intCol + 2), sngX(intCol), sngY, False)
+        For intCol As Integer = 0 To gDBTable.Columns.Count - 1
+            If intCol + 2 <= UBound(gudtItemNM) Then drawText(gudtItemNM(intCol + 2), msngX(intCol), sngY, False)
         Next
         drawLine(PAGE_MARGIN, sngY + ROW_H, PAGE_W - PAGE_MARGIN)
 
         For intRow As Integer = (intPage - 1) * ROWS_PAGE To Math.Min(gDBTable.Rows.Count, intPage * ROWS_PAGE) - 1
             sngY += ROW_H
-            For intCol As Integer = 0 To intCols - 1
-                drawText(gDBTable.Rows(intRow)(intCol).ToString, sngX(intCol), sngY + 2, False)
+            For intCol As Integer = 0 To gDBTable.Columns.Count - 1
+                drawText(gDBTable.Rows(intRow)(intCol).ToString, msngX(intCol), sngY + 2, False)
             Next
         Next
 
         Return intPage < intPages
     End Function
 
+    ''' <summary>
+    ''' Shares the page's width among the columns by the bytes of their longest caption or value.
+    ''' </summary>
+    Private Sub psbColumn_X()
+        Dim encSJIS As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
+        Dim intBytes(gDBTable.Columns.Count - 1) As Integer
+        For intCol As Integer = 0 To gDBTable.Columns.Count - 1
+            If intCol + 2 <= UBound(gudtItemNM) Then intBytes(intCol) = encSJIS.GetByteCount(gudtItemNM(intCol + 2) & "  ")
+            For Each row As DataRow In gDBTable.Rows
+                intBytes(intCol) = Math.Max(intBytes(intCol), encSJIS.GetByteCount(row(intCol).ToString & "  "))
+            Next
+        Next
+        ReDim msngX(gDBTable.Columns.Count)
+        msngX(0) = PAGE_MARGIN
+        For intCol As Integer = 0 To gDBTable.Columns.Count - 1
+            msngX(intCol + 1) = msngX(intCol) + (PAGE_W - PAGE_MARGIN * 2) * intBytes(intCol) / Math.Max(1, intBytes.Sum)
+        Next
+    End Sub
+
     Private Sub mdocPrint_BeginPrint(sender As Object, e As PrintEventArgs) Handles mdocPrint.BeginPrint
         mintPage = 0
     End Sub
 
     Private Sub mdocPrint_PrintPage(sender As Object, e As PrintPageEventArgs) Handles mdocPrint.PrintPage
+        ' A printer takes the layout in points. A preview is drawn in its own unit, 1/100 inch, as
+        ' Mono draws it wrongly in points.
+        Dim sngK As Single = 1
+        If mdocPrint.PrintController.IsPreview Then sngK = 100 / 72 Else e.Graphics.PageUnit = GraphicsUnit.Point
         Using fntTitle As New Font(FONT_NAME, 12), fntBody As New Font(FONT_NAME, 7)
-            e.Graphics.PageUnit = GraphicsUnit.Point
             mintPage += 1
             e.HasMorePages = fncPage_Layout(mintPage,
-                Sub(strText, sngX, sngY, blnTitle) e.Graphics.DrawString(strText, If(blnTitle, fntTitle, fntBody), Brushes.Black, sngX, sngY),
-                Sub(sngX1, sngY, sngX2) e.Graphics.DrawLine(Pens.Black, sngX1, sngY, sngX2, sngY))
+                Sub(strText, sngX, sngY, blnTitle) e.Graphics.DrawString(strText, If(blnTitle, fntTitle, fntBody), Brushes.Black, sngX * sngK, sngY * sngK),
+                Sub(sngX1, sngY, sngX2) e.Graphics.DrawLine(Pens.Black, sngX1 * sngK, sngY * sngK, sngX2 * sngK, sngY * sngK))
         End Using
     End Sub
 
