@@ -218,6 +218,9 @@ Public Class mFrmTANTO_OUT
         End With
 
         With Me.dgvBody
+            ' Only the columns that subDataGrid_Set makes are shown; a column that mblnIn有効 leaves
+            ' out must not come back from the data source.
+            .AutoGenerateColumns = False
             .AllowUserToResizeRows = False
             .RowHeadersVisible = False
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect

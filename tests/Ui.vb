@@ -35,14 +35,14 @@ Public Module Ui
                     Catch ex As Exception
                         errAct = ex
                     End Try
-                    If Not frm.IsDisposed Then Press(frm, Keys.F1)
+                    If frm.Visible Then Press(frm, Keys.F1)
                 End Sub
             tmrWatch.Start()
             tmrAct.Start()
             start()
         End Using
         OnDialog = Nothing
-        If errAct IsNot Nothing Then Throw New Exception(errAct.Message, errAct)
+        If errAct IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(errAct).Throw()
     End Sub
 
     Private Sub Watch()
