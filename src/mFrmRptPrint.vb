@@ -25,17 +25,16 @@ Public Class mFrmRptPrint
     Private mstrPrinted As String = Format(Now, "yyyy/MM/dd HH:mm")
 
     Protected Overrides Sub OnLoad(e As EventArgs)
-        mdocPrint.DefaultPageSettings.Landscape = True
         Select Case gintPrintType
             Case 1
                 ' Mono's preview draws on the paper upright whatever Landscape says, so the preview
                 ' gets A4 on its side as its paper (1/100 inch).
                 mdocPrint.DefaultPageSettings.PaperSize = New PaperSize("A4", 1169, 827)
-                mdocPrint.DefaultPageSettings.Landscape = False
                 Document = mdocPrint
                 ClientSize = New Size(1000, 720)
                 StartPosition = FormStartPosition.CenterScreen
             Case 2
+                mdocPrint.DefaultPageSettings.Landscape = True
                 mdocPrint.Print()
                 Close()
             Case 3

@@ -1,15 +1,10 @@
-Imports System.IO
 Imports System.Reflection
 Imports Oracle.DataAccess.Client
 
 ''' <summary>The form as a calling screen uses it: mode 0, picking one staff member.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class CallerTests
-
-    <SetUp>
-    Public Sub RestoreSettings()
-        File.Copy(Path.Combine(BinDir, "Setting.xml.orig"), Path.Combine(BinDir, "Setting.xml"), True)
-    End Sub
+    Inherits UiFixture
 
     Private Shared Function NewPicker() As mFrmTANTO_OUT
         Dim frm As New mFrmTANTO_OUT With {.mintInMaster = 7, .mintInMode = 0, .mintInKaisya = 1}

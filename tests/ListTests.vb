@@ -1,14 +1,8 @@
-Imports System.IO
-
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class ListTests
+    Inherits UiFixture
 
     Private Shared ReadOnly Company1 As Long() = {1L, 2, 3, 12, 120, 312}.Concat(Enumerable.Range(1001, 40).Select(Function(i) CLng(i))).ToArray
-
-    <SetUp>
-    Public Sub RestoreSettings()
-        File.Copy(Path.Combine(BinDir, "Setting.xml.orig"), Path.Combine(BinDir, "Setting.xml"), True)
-    End Sub
 
     Private Shared Sub Search(frm As Form, blnName As Boolean, blnPart As Boolean, strText As String)
         Find(Of RadioButton)(frm, If(blnName, "rdbNm", "rdbCd")).Checked = True

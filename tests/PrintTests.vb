@@ -3,15 +3,7 @@ Imports System.IO
 
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class PrintTests
-
-    Private mstrDir As String
-
-    <SetUp>
-    Public Sub RestoreSettings()
-        File.Copy(Path.Combine(BinDir, "Setting.xml.orig"), Path.Combine(BinDir, "Setting.xml"), True)
-        mstrDir = Path.Combine(Path.GetTempPath, "tanto-pdf-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(mstrDir)
-    End Sub
+    Inherits UiFixture
 
     ''' <summary>The PDF's text, pages parted by form feeds, as pdftotext reads it.</summary>
     Private Shared Function PdfText(strFile As String) As String

@@ -1,13 +1,8 @@
-Imports System.IO
 Imports System.Reflection
 
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class RangeTests
-
-    <SetUp>
-    Public Sub RestoreSettings()
-        File.Copy(Path.Combine(BinDir, "Setting.xml.orig"), Path.Combine(BinDir, "Setting.xml"), True)
-    End Sub
+    Inherits UiFixture
 
     ''' <summary>Types strCode into the box and leaves it for the other code box.</summary>
     Private Shared Sub EnterCode(frm As Form, strBox As String, strCode As String)

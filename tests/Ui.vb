@@ -97,3 +97,17 @@ Public Module Ui
     End Sub
 
 End Module
+
+''' <summary>Each test starts from the shipped settings and gets an empty folder of its own.</summary>
+Public MustInherit Class UiFixture
+
+    Protected mstrDir As String
+
+    <SetUp>
+    Public Sub RestoreSettings()
+        File.Copy(Path.Combine(BinDir, "Setting.xml.orig"), Path.Combine(BinDir, "Setting.xml"), True)
+        mstrDir = Path.Combine(Path.GetTempPath, "tanto-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(mstrDir)
+    End Sub
+
+End Class
