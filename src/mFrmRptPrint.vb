@@ -20,11 +20,12 @@ Public Class mFrmRptPrint
 
     Private WithEvents mdocPrint As New PrintDocument With {.DocumentName = "担当者マスター一覧"}
     Private mintPage As Integer
-    ''' <summary>Left edge of each column, set for each document by psbColumn_X.</summary>
+    ''' <summary>Left edge of each column, set once by psbColumn_X.</summary>
     Private msngX() As Single
     Private mstrPrinted As String = Format(Now, "yyyy/MM/dd HH:mm")
 
     Protected Overrides Sub OnLoad(e As EventArgs)
+        psbColumn_X()
         Select Case gintPrintType
             Case 1
                 ' Mono's preview draws on the paper upright whatever Landscape says, so the preview
@@ -52,7 +53,6 @@ Public Class mFrmRptPrint
         Dim intPages As Integer = Math.Max(1, Math.Ceiling(gDBTable.Rows.Count / ROWS_PAGE))
         Dim sngY As Single = PAGE_MARGIN + 30
 
-        If intPage = 1 Then psbColumn_X()
         drawText("担当者マスター一覧", PAGE_MARGIN, PAGE_MARGIN, True)
         drawText(mstrPrinted & "   " & intPage & " / " & intPages & " 頁", PAGE_W - PAGE_MARGIN - 110, PAGE_MARGIN + 6, False)
 
@@ -83,10 +83,11 @@ Public Class mFrmRptPrint
                 intBytes(intCol) = Math.Max(intBytes(intCol), encSJIS.GetByteCount(row(intCol).ToString & "  "))
             Next
         Next
+        Dim sngPerByte As Single = (PAGE_W - PAGE_MARGIN * 2) / Math.Max(1, intBytes.Sum)
         ReDim msngX(gDBTable.Columns.Count)
         msngX(0) = PAGE_MARGIN
         For intCol As Integer = 0 To gDBTable.Columns.Count - 1
-            msngX(intCol + 1) = msngX(intCol) + (PAGE_W - PAGE_MARGIN * 2) * intBytes(intCol) / Math.Max(1, intBytes.Sum)
+            msngX(intCol + 1) = msngX(intCol) + sngPerByte * intBytes(intCol)
         Next
     End Sub
 
