@@ -83,9 +83,11 @@ Public Class mFrmTANTO_OUT
     Private mlngCond3_To As Long
 #End Region
 
-    Public mudtItemNM(21) As String
+    Public mudtItemNM(23) As String
     Private intSaveLeft As Integer
     Private intSaveSize As Integer
+    ''' <summary>True once the settings were read and copied and the connection is set.</summary>
+    Private mblnLoaded As Boolean
 
     <STAThread()> _
     Public Shared Sub Main()
@@ -99,6 +101,8 @@ Public Class mFrmTANTO_OUT
 
     Private Sub mFrmTANTO_OUT_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyClass.FormClosed
 
+        ' A load that stopped early read no settings to write back and opened no connection.
+        If Not mblnLoaded Then Exit Sub
         ' Staff, level and last CSV path are written back to the settings before psb共通終了. The path
         ' is the folder of the last fully successful CSV export.
         gobjCommDB.Xml初期設定.Xml担当者 = Format(glngIni担当者, "00000")
@@ -124,8 +128,9 @@ Public Class mFrmTANTO_OUT
         ' // 環境の設定開始
         ' //------------------
         If gobjCommDB.pfc共通開始(Nothing) = False Then
-            ' On failure, the remaining setup, including mfrm_load_sub, is skipped.
+            ' On failure the form closes and the remaining setup, including mfrm_load_sub, is skipped.
             MsgBox("プログラム開始できませんでした。強制終了いたします。")
+            Me.Close()
             Exit Sub
         End If
 
@@ -135,6 +140,7 @@ Public Class mFrmTANTO_OUT
             '//--接続
             If gobjCommDB.pfcDBOpen() = False Then
                 MsgBox("データベースに接続できませんでした。強制終了いたします。")
+                Me.Close()
                 Exit Sub
             Else
                 blnDBOpen = True
@@ -186,6 +192,7 @@ Public Class mFrmTANTO_OUT
         gintIniPrintNo = gobjCommDB.Xml初期設定.XmlPrintNo
         gintIni検索 = gobjCommDB.Xml初期設定.Xml検索
         gintIniTotalPage = gobjCommDB.Xml初期設定.XmlTotalPage
+        mblnLoaded = True
 
         mfrm_load_sub()
     End Sub
@@ -278,6 +285,8 @@ Public Class mFrmTANTO_OUT
     ''' </summary>
     Private Sub mfrm_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
 
+        ' A form that closed in Load may still be shown once; it has no connection to query.
+        If Not mblnLoaded Then Exit Sub
         ' // 終了
         With CntFP
             .mcntFP_Init()
@@ -1563,7 +1572,7 @@ Public Class mFrmTANTO_OUT
         End If
 
         With gobjTANTO
-            .mintKAISYA = gintIni会社
+            .mintKAISYA = mintInKaisya
             .fncSQL_DataTable_DataGridIndex_Get(gdtbTANTO)
         End With
     End Sub
@@ -1704,8 +1713,8 @@ Public Class mFrmTANTO_OUT
     Private Function fncTANTO_GetNM(ByVal lngCD As Long, ByRef strNM As String) As Boolean
 
         With gobjTANTO
-            ' The lookup uses gintIni会社, while the list query filters on mintInKaisya.
-            .mintKAISYA = gintIni会社
+            ' The lookup uses the list query's company, mintInKaisya.
+            .mintKAISYA = mintInKaisya
             .mlngCD = lngCD
 
             .fncTANTO_Check()
@@ -1720,8 +1729,9 @@ Public Class mFrmTANTO_OUT
         Dim mlng開始 As Long
         Dim mlng終了 As Long
 
-        mlng開始 = txtinPnl1_F.Text
-        mlng終了 = txtinPnl1_T.Text
+        ' An empty box stands for the end of the full range, as in subNewSQL_Set.
+        mlng開始 = If(txtinPnl1_F.Text = "", "0", txtinPnl1_F.Text)
+        mlng終了 = If(txtinPnl1_T.Text = "", "9999999999999", txtinPnl1_T.Text)
 
         ' When From is greater than To, message 16 is shown and False is returned, so callers skip
         ' the update.

@@ -73,6 +73,7 @@ Public Class CallerTests
         frm.mblnIn有効(4) = False
         frm.mblnIn有効(22) = False
         frm.mblnIn有効(6) = False
+        frm.mudtItemNM(2) = "担当者"
         Run(Sub() frm.ShowDialog(),
             Sub(f)
                 Dim cols As DataGridViewColumnCollection = Find(Of DataGridView)(f, "dgvBody").Columns
@@ -81,6 +82,7 @@ Public Class CallerTests
                 CollectionAssert.DoesNotContain(strBound, "KANA")
                 CollectionAssert.DoesNotContain(strBound, "TAISYOKU")
                 Assert.AreEqual({"CD", "NM", "TENPO", "LEVELNO", "SALARY", "ANSYO"}, strBound.Take(6))
+                Assert.AreEqual("担当者*", cols("CD").HeaderText)
                 Assert.IsFalse(cols("ANSYO").Visible)
                 Assert.IsTrue(cols("OPNFLG").Visible)
             End Sub)

@@ -66,6 +66,18 @@ Public Class ListTests
     End Sub
 
     <Test>
+    Public Sub NoSettingsOrNoDatabaseSaysSoAndCloses()
+        SetSetting("Xmlオラクル", "Data Source=127.0.0.1:1/tanto;User Id=tanto;Password=tanto")
+        Run(AddressOf mFrmTANTO_OUT.Main, Nothing)
+        Assert.AreEqual({"データベースに接続できませんでした。強制終了いたします。"}, Messages)
+        Assert.AreEqual("00001", Settings.Root.Element("Xml担当者").Value)
+        IO.File.Delete(IO.Path.Combine(BinDir, "Setting.xml"))
+        Run(AddressOf mFrmTANTO_OUT.Main, Nothing)
+        Assert.AreEqual({"プログラム開始できませんでした。強制終了いたします。"}, Messages)
+        Assert.IsFalse(IO.File.Exists(IO.Path.Combine(BinDir, "Setting.xml")))
+    End Sub
+
+    <Test>
     Public Sub F1ClosesAndWritesTheSettingsBack()
         SetSetting("Xml担当者", "7")
         SetSetting("XmlCSV_WRITE_PATHLast", "/tmp/last")

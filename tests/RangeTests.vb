@@ -28,6 +28,9 @@ Public Class RangeTests
                     Assert.AreEqual("高橋山子", Find(Of Label)(frm, "lblinPnl1_T").Text)
                     EnterCode(frm, "txtinPnl1_T", "999")
                     Assert.AreEqual("", Find(Of Label)(frm, "lblinPnl1_T").Text)
+                    EnterCode(frm, "txtinPnl1_F", "")
+                    EnterCode(frm, "txtinPnl1_T", "3")
+                    Assert.AreEqual("佐藤一郎", Find(Of Label)(frm, "lblinPnl1_T").Text)
                 End Sub)
     End Sub
 
@@ -40,6 +43,7 @@ Public Class RangeTests
                     Pick(frm, "cboinPnl1_F", 3)
                     Assert.AreEqual("12", Find(Of TextBox)(frm, "txtinPnl1_F").Text)
                     Assert.AreEqual("山本次郎", Find(Of Label)(frm, "lblinPnl1_F").Text)
+                    Find(Of TextBox)(frm, "txtinPnl1_T").Text = ""
                     Pick(frm, "cboinPnl1_T", 5)
                     Assert.AreEqual("312", Find(Of TextBox)(frm, "txtinPnl1_T").Text)
                     Assert.AreEqual("高橋山子", Find(Of Label)(frm, "lblinPnl1_T").Text)

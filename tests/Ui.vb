@@ -20,6 +20,7 @@ Public Module Ui
         Run(AddressOf mFrmTANTO_OUT.Main, act)
     End Sub
 
+    ''' <summary>Runs start; act Nothing for a start that never shows the form.</summary>
     Public Sub Run(start As Action, act As Action(Of mFrmTANTO_OUT))
         Dim errAct As Exception = Nothing
         Messages.Clear()
@@ -27,8 +28,9 @@ Public Module Ui
             AddHandler tmrWatch.Tick, Sub() Watch()
             AddHandler tmrAct.Tick,
                 Sub()
-                    Dim frm As mFrmTANTO_OUT = Application.OpenForms.OfType(Of mFrmTANTO_OUT).FirstOrDefault
-                    If frm Is Nothing OrElse Not frm.Visible Then Return
+                    ' Mono leaves a form that closed in Load among the open forms.
+                    Dim frm As mFrmTANTO_OUT = Application.OpenForms.OfType(Of mFrmTANTO_OUT).FirstOrDefault(Function(f) f.Visible)
+                    If act Is Nothing OrElse frm Is Nothing Then Return
                     tmrAct.Stop()
                     Try
                         act(frm)
