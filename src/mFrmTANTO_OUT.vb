@@ -674,7 +674,7 @@ Public Class mFrmTANTO_OUT
         NnsTxtSearch.Focus()
     End Sub
 
-    Private Sub rdbKana_CheckedChanged(sender As Object, e As System.EventArgs) Handles rdbNm.CheckedChanged
+    Private Sub rdbNm_CheckedChanged(sender As Object, e As System.EventArgs) Handles rdbNm.CheckedChanged
         Call pnlCd_Kana_Ctrl()
         NnsTxtSearch.Focus()
     End Sub
@@ -1311,7 +1311,7 @@ Public Class mFrmTANTO_OUT
 
     End Sub
 
-    Private Sub dgvSIRKRT_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellContentClick
+    Private Sub dgvBody_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellContentClick
         ' For a text column this event fires only when the cell text itself is clicked, not the
         ' empty part of the cell.
         If e.ColumnIndex = 0 Then
@@ -1594,7 +1594,7 @@ Public Class mFrmTANTO_OUT
 
     End Sub
 
-    Private Sub cboinPnl1_F_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cboinPnl1_F.SelectionChangeCommitted
+    Private Sub cboinPnl1_F_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cboinPnl1_F.SelectionChangeCommitted
 
         Dim ldtr As DataRow
 
@@ -1623,7 +1623,7 @@ Public Class mFrmTANTO_OUT
 
     End Sub
 
-    Private Sub cboinPnl1_F_DropDownClose(sender As Object, e As System.EventArgs) Handles cboinPnl1_F.DropDownClosed
+    Private Sub cboinPnl1_F_DropDownClosed(sender As Object, e As System.EventArgs) Handles cboinPnl1_F.DropDownClosed
 
         With cboinPnl1_F
             .SetBounds(intSaveLeft, .Top, intSaveSize, .Height)
@@ -1635,7 +1635,7 @@ Public Class mFrmTANTO_OUT
 
     End Sub
 
-    Private Sub txtinPnl1_F_TextChanged(sender As Object, e As System.EventArgs) Handles txtinPnl1_F.LostFocus
+    Private Sub txtinPnl1_F_LostFocus(sender As Object, e As System.EventArgs) Handles txtinPnl1_F.LostFocus
 
         Dim strNm As String = Nothing
 
@@ -1650,7 +1650,7 @@ Public Class mFrmTANTO_OUT
 
     End Sub
 
-    Private Sub cboinPnl1_T_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cboinPnl1_T.SelectionChangeCommitted
+    Private Sub cboinPnl1_T_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cboinPnl1_T.SelectionChangeCommitted
 
         Dim ldtr As DataRow
 
@@ -1679,7 +1679,7 @@ Public Class mFrmTANTO_OUT
 
     End Sub
 
-    Private Sub cboinPnl1_T_DropDownClose(sender As Object, e As System.EventArgs) Handles cboinPnl1_T.DropDownClosed
+    Private Sub cboinPnl1_T_DropDownClosed(sender As Object, e As System.EventArgs) Handles cboinPnl1_T.DropDownClosed
         With cboinPnl1_T
             .SetBounds(intSaveLeft, .Top, intSaveSize, .Height)
             .Refresh()
@@ -1687,7 +1687,7 @@ Public Class mFrmTANTO_OUT
         Me.SelectNextControl(txtinPnl1_T, True, True, True, True)
 
     End Sub
-    Private Sub txtinPnl1_T_TextChanged(sender As Object, e As System.EventArgs) Handles txtinPnl1_T.LostFocus
+    Private Sub txtinPnl1_T_LostFocus(sender As Object, e As System.EventArgs) Handles txtinPnl1_T.LostFocus
         Dim strNm As String = Nothing
 
         If txtinPnl1_T.Text = "" Then Exit Sub
