@@ -450,7 +450,7 @@ Public Class mFrmTANTO_OUT
 
             CntFP.mcntFPstrMsg = "ＰＤＦ書出し中です。"
             ' The print form opens for PDF only when the file dialog returned status 0.
-            intPDFFile_Out_RTN = subPDFFile_Out()
+            intPDFFile_Out_RTN = fncPDFFile_Out()
             If intPDFFile_Out_RTN = 0 Then
                 gintPrintType = 3
                 My.Forms.mFrmRptPrint.ShowDialog()
@@ -487,7 +487,7 @@ Public Class mFrmTANTO_OUT
     '//
     '//備考
     '//*****************************************************************************
-    Private Function subPDFFile_Out() As Integer
+    Private Function fncPDFFile_Out() As Integer
 
         Dim strCSV_Write_File_Name As String
         Dim intCSV_Write_Status As Integer
@@ -851,7 +851,7 @@ Public Class mFrmTANTO_OUT
     '//備考
     '//********************************************************************************
     Private Function fcGet_Exec() As Boolean
-        Dim mblnReturn As Boolean = False
+        Dim blnReturn As Boolean = False
         Dim DataCount As Decimal = 0
         Me.Refresh()
 
@@ -896,11 +896,11 @@ Public Class mFrmTANTO_OUT
 
             dgvBody.DataSource = gDBTable
             dgvBody.Focus()
-            mblnReturn = True
+            blnReturn = True
 
         End If
 
-        Return mblnReturn
+        Return blnReturn
 
     End Function
 
@@ -1518,7 +1518,7 @@ Public Class mFrmTANTO_OUT
 
         Dim intCntItem As Integer
         Dim intCnt As Integer
-        Dim dtmDataRow As DataRow = Nothing
+        Dim dtrDataRow As DataRow = Nothing
         Dim strCSVWrite As String = ""
         Dim intCount As Integer = 0
         Dim blnReturn As Boolean
@@ -1533,7 +1533,7 @@ Public Class mFrmTANTO_OUT
         blnReturn = True
 
         '// データをCSV出力
-        For Each dtmDataRow In gDBTable.Rows
+        For Each dtrDataRow In gDBTable.Rows
             intCount += 1                              '"進行状況"バーの現在値設定
             CntFP.mcntFPintPbar(1) = intCount
             CntFP.cntsubFP_Disp(6)                     '画面下部の"進行状況"バーの表示
@@ -1541,7 +1541,7 @@ Public Class mFrmTANTO_OUT
             For intCnt = 0 To intCntItem - 1
                 ' Each field is followed by a comma, so every line ends with one. Values are not
                 ' quoted.
-                strCSVWrite = strCSVWrite & dtmDataRow(intCnt).ToString & ","
+                strCSVWrite = strCSVWrite & dtrDataRow(intCnt).ToString & ","
             Next
             ' Stops at the first failed line. Rows already written stay in the file.
             If gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, strCSVWrite) = False Then
@@ -1654,7 +1654,7 @@ Public Class mFrmTANTO_OUT
 
         Dim ldtr As DataRow
 
-        If sub範囲() = False Then
+        If fnc範囲() = False Then
             Exit Sub
         End If
 
@@ -1693,7 +1693,7 @@ Public Class mFrmTANTO_OUT
         If txtinPnl1_T.Text = "" Then Exit Sub
 
         ' The name is looked up and the text reformatted only while From is not greater than To.
-        If sub範囲() = True Then
+        If fnc範囲() = True Then
 
             Call fncTANTO_GetNM(txtinPnl1_T.Text, strNm)
             txtinPnl1_T.Text = Format(CLng(txtinPnl1_T.Text), "############0")
@@ -1724,18 +1724,18 @@ Public Class mFrmTANTO_OUT
 
     End Function
 
-    Private Function sub範囲() As Boolean
+    Private Function fnc範囲() As Boolean
 
-        Dim mlng開始 As Long
-        Dim mlng終了 As Long
+        Dim lng開始 As Long
+        Dim lng終了 As Long
 
         ' An empty box stands for the end of the full range, as in subNewSQL_Set.
-        mlng開始 = If(txtinPnl1_F.Text = "", "0", txtinPnl1_F.Text)
-        mlng終了 = If(txtinPnl1_T.Text = "", "9999999999999", txtinPnl1_T.Text)
+        lng開始 = If(txtinPnl1_F.Text = "", "0", txtinPnl1_F.Text)
+        lng終了 = If(txtinPnl1_T.Text = "", "9999999999999", txtinPnl1_T.Text)
 
         ' When From is greater than To, message 16 is shown and False is returned, so callers skip
         ' the update.
-        If mlng開始 > mlng終了 Then
+        If lng開始 > lng終了 Then
 
             If gobjCommDB.FncGET_MSG(16, 16) = True Then
                 MsgBox(gobjCommDB.mstrMsg_1)
