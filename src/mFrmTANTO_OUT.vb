@@ -381,8 +381,8 @@ Public Class mFrmTANTO_OUT
 
 
     ''' <summary>
-    ''' KeyPreview is True, so the form sees keys before the focused control. Key codes 112 to 135
-    ''' are F1 to F24; subtracting 111 gives function number 1 to 24, e.g. F5 (116) becomes 5, F印刷.
+    ''' KeyPreview is True, so the form sees keys before the focused control. Keys.F1 to Keys.F24
+    ''' become function number 1 to 24, e.g. F5 becomes 5, F印刷.
     ''' </summary>
     Private Sub mfrm_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
@@ -400,8 +400,8 @@ Public Class mFrmTANTO_OUT
         '//F11 = 122
         '//F12 = 123
 
-        If e.KeyCode >= 112 And e.KeyCode <= 135 Then
-            CntFP.cntFkey_Down_Chk(e.KeyCode - 111)
+        If e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F24 Then
+            CntFP.cntFkey_Down_Chk(e.KeyCode - Keys.F1 + 1)
         End If
     End Sub
 
@@ -736,8 +736,8 @@ Public Class mFrmTANTO_OUT
             dgvBody.Visible = False
 
             ' F3 and F12 stay off while no list is shown.
-            Fkey(3) = False
-            Fkey(12) = False
+            Fkey(F中止) = False
+            Fkey(F選択) = False
 
             rdbCd.Checked = True
             rdbFront.Checked = True
@@ -745,23 +745,23 @@ Public Class mFrmTANTO_OUT
             NnsTxtSearch.Focus()
         Else
             dgvBody.Visible = True
-            Fkey(3) = True
+            Fkey(F中止) = True
             ' F12 selection is offered only in mode 0.
-            If mintInMode = 0 Then Fkey(12) = True
+            If mintInMode = 0 Then Fkey(F選択) = True
         End If
 
         ' Index 0 of mbln有効 controls the output keys: F5 to F8 are enabled only while it is False.
         ' The defaults in mfrm_load_sub fill indexes 1 to 50 only, so output stays enabled then.
         If mbln有効(0) = False Then
-            Fkey(5) = True
-            Fkey(6) = True
-            Fkey(7) = True
-            Fkey(8) = True
+            Fkey(F印刷) = True
+            Fkey(F即印刷) = True
+            Fkey(FＰＤＦ) = True
+            Fkey(FＣＳＶ) = True
         Else
-            Fkey(5) = False
-            Fkey(6) = False
-            Fkey(7) = False
-            Fkey(8) = False
+            Fkey(F印刷) = False
+            Fkey(F即印刷) = False
+            Fkey(FＰＤＦ) = False
+            Fkey(FＣＳＶ) = False
         End If
 
 
