@@ -410,8 +410,6 @@ Public Class mFrmTANTO_OUT
     ''' </summary>
     Private Sub CntFP_cntFkey_Down(e As Integer) Handles CntFP.cntFkey_Down
 
-        Dim intPDFFile_Out_RTN As Integer
-
         gcntFP = CntFP
         CntFP.mcntFPintPbar(1) = 0
         CntFP.cntsubFP_Disp(6)
@@ -450,8 +448,7 @@ Public Class mFrmTANTO_OUT
 
             CntFP.mcntFPstrMsg = "ＰＤＦ書出し中です。"
             ' The print form opens for PDF only when the file dialog returned status 0.
-            intPDFFile_Out_RTN = fncPDFFile_Out()
-            If intPDFFile_Out_RTN = 0 Then
+            If fncPDFFile_Out() = 0 Then
                 gintPrintType = 3
                 My.Forms.mFrmRptPrint.ShowDialog()
                 My.Forms.mFrmRptPrint = Nothing
@@ -489,7 +486,6 @@ Public Class mFrmTANTO_OUT
     '//*****************************************************************************
     Private Function fncPDFFile_Out() As Integer
 
-        Dim strCSV_Write_File_Name As String
         Dim intCSV_Write_Status As Integer
 
         ' PDF output reuses the CSV dialog fields of gobjCommDB and always starts in the
@@ -500,7 +496,6 @@ Public Class mFrmTANTO_OUT
         gobjCommDB.mstrCSV_Write_Filter = "PDFファイル(*.pdf)|*.PDF"
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
         Call gobjCommDB.pfcCSV_Write_Main()
-        strCSV_Write_File_Name = gobjCommDB.mstrCSV_Write_File_Name
         intCSV_Write_Status = gobjCommDB.mintCSV_Write_Status
 
         If intCSV_Write_Status = 0 Then
@@ -852,7 +847,6 @@ Public Class mFrmTANTO_OUT
     '//********************************************************************************
     Private Function fcGet_Exec() As Boolean
         Dim blnReturn As Boolean = False
-        Dim DataCount As Decimal = 0
         Me.Refresh()
 
         If (gobjTANTO.fncSQL_DataTable_EXEC(mstrSQL) = True) Then
@@ -863,9 +857,6 @@ Public Class mFrmTANTO_OUT
                 ' which callers do through subChangeState(1).
                 Fkey(F選択) = True
             End If
-
-            '抽出データの行数を取得する
-            DataCount = gDBTable.Rows.Count
 
             ' No rows returns False, so callers can rely on Rows(0) existing whenever this
             ' function returns True.
@@ -888,7 +879,7 @@ Public Class mFrmTANTO_OUT
             ' because blnDataGrid_set stays True.
             If blnDataGrid_set = False Then Call subDataGrid_Set()
 
-            If DataCount <= 10 Then
+            If gDBTable.Rows.Count <= 10 Then
                 dgvBody.Width = 760
             Else
                 dgvBody.Width = 780
@@ -919,11 +910,6 @@ Public Class mFrmTANTO_OUT
     Private Sub subDataGrid_Set()
 
         Dim i As Integer
-        Dim dgcColumn As DataGridViewTextBoxColumn
-        Dim dgcColumnButton As DataGridViewButtonColumn
-
-        dgcColumn = New DataGridViewTextBoxColumn
-        dgcColumnButton = New DataGridViewButtonColumn
 
         If mudtItemNM(2) = Nothing Then
             gobjTANTO.sub_IDNM()
@@ -1369,7 +1355,6 @@ Public Class mFrmTANTO_OUT
     '//*******************************************************************************
     Private Sub subＣＳＶ書出処理()
 
-        Dim strCSV_Write_File_Name As String
         Dim intCSV_Write_Status As Integer
         Dim strLOG As String
 
@@ -1386,7 +1371,6 @@ Public Class mFrmTANTO_OUT
         gobjCommDB.mstrCSV_Write_Filter = "CSVファイル(*.csv)|*.CSV"
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".CSV"
         Call gobjCommDB.pfcCSV_Write_Main()
-        strCSV_Write_File_Name = gobjCommDB.mstrCSV_Write_File_Name
         intCSV_Write_Status = gobjCommDB.mintCSV_Write_Status
 
         If intCSV_Write_Status = 0 Then
@@ -1558,8 +1542,6 @@ Public Class mFrmTANTO_OUT
 #End Region
 
     Private Sub subGetTANTONM()
-        Dim pstrWork As String = ""
-
         '// テーブルスキーマ定義
         Dim keys(0) As DataColumn
 
@@ -1661,7 +1643,7 @@ Public Class mFrmTANTO_OUT
         ldtr = gdtbTANTO.Rows(cboinPnl1_T.SelectedIndex)
 
 
-        txtinPnl1_T.Text = Format(CLng(ldtr.Item("CD")), "####0")
+        txtinPnl1_T.Text = Format(ldtr.Item("CD"), "####0")
         lblinPnl1_T.Text = ldtr.Item("NM").ToString
 
     End Sub
